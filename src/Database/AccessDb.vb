@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Web
 
-Namespace Database
+Namespace Database.Access
 
 #Region "AccessDb"
 

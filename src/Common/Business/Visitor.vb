@@ -147,15 +147,15 @@ Namespace Common.Business
 		''' with this object. With no handler attached, they do nothing.
 		''' </summary>
 		Public Sub Save()
-			RaiseEvent Create(Me, New Common.Business.VisitorEventArgs(Me))
+			RaiseEvent Create(Me, New VisitorEventArgs(Me))
 		End Sub
 
 		Public Sub Delete()
-			RaiseEvent Remove(Me, New Common.Business.VisitorEventArgs(Me))
+			RaiseEvent Remove(Me, New VisitorEventArgs(Me))
 		End Sub
 
 		Public Sub Update()
-			RaiseEvent Edit(Me, New Common.Business.VisitorEventArgs(Me))
+			RaiseEvent Edit(Me, New VisitorEventArgs(Me))
 		End Sub
 
 		Private Sub LazyLoadAddress()
