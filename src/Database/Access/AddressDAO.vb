@@ -175,14 +175,14 @@ Public Class AddressDAO
         Dim SQL As New StringBuilder
         SQL.Append("DELETE * FROM [Addresses] WHERE ")
         SQL.Append(" [AddressID]=" + AddressID.ToString())
-        AccessDb.GetDataTable(SQL.ToString())
+        AccessDb.Update(SQL.ToString())
     End Sub
 
     Public Sub DeleteWhere(ByVal WhereSQL As String)
         Dim SQL As New StringBuilder
         SQL.Append("DELETE * FROM [Addresses] WHERE ")
         SQL.Append(WhereSQL)
-        AccessDb.GetDataTable(SQL.ToString())
+        AccessDb.Update(SQL.ToString())
     End Sub
 
 

@@ -262,7 +262,7 @@ Namespace Database.Access
 			Dim sql As New StringBuilder
 			sql.Append("DELETE * FROM [Communities] WHERE ")
 			sql.Append(" [CommunityID]=" & CommunityID.ToString())
-			Database.Access.AccessDb.GetDataTable(sql.ToString)
+			Database.Access.AccessDb.Update(sql.ToString)
 
 		End Sub
 
@@ -272,7 +272,7 @@ Namespace Database.Access
 			Dim sql As New StringBuilder
 			sql.Append("DELETE * FROM [Communities] WHERE ")
 			sql.Append(WhereSQL)
-			Database.Access.AccessDb.GetDataTable(sql.ToString)
+			Database.Access.AccessDb.Update(sql.ToString)
 
 		End Sub
 

@@ -171,7 +171,7 @@ Namespace Database.Access
 			Dim sql As New StringBuilder
 			sql.Append("DELETE * FROM [Countries] WHERE ")
 			sql.Append(" [CountryID]=" & CountryID.ToString())
-			Database.Access.AccessDb.GetDataTable(sql.ToString)
+			Database.Access.AccessDb.Update(sql.ToString)
 
 		End Sub
 
@@ -181,7 +181,7 @@ Namespace Database.Access
 			Dim sql As New StringBuilder
 			sql.Append("DELETE * FROM [Countries] WHERE ")
 			sql.Append(WhereSQL)
-			Database.Access.AccessDb.GetDataTable(sql.ToString)
+			Database.Access.AccessDb.Update(sql.ToString)
 
 		End Sub
 

@@ -213,7 +213,7 @@ Public Class MemberCommunityDAO
         sql.Append("DELETE * FROM [MemberCommunities] WHERE ")
         sql.Append(" [MemberCommunityID]=" + MemberCommunityID.ToString)
 
-        AccessDb.GetDataTable(sql.ToString())
+        AccessDb.Update(sql.ToString())
 
     End Sub
 
@@ -232,7 +232,7 @@ Public Class MemberCommunityDAO
         sql.Append("DELETE * FROM [MemberCommunities] WHERE ")
         sql.Append(WhereSQL)
 
-        AccessDb.GetDataTable(sql.ToString())
+        AccessDb.Update(sql.ToString())
 
     End Sub
 

@@ -347,7 +347,7 @@ Public Class MemberDAO
         sql.Append("DELETE * FROM [Members] WHERE ")
         sql.Append(" [MemberID]=" + MemberID.ToString)
 
-        AccessDb.GetDataTable(sql.ToString())
+        AccessDb.Update(sql.ToString())
 
     End Sub
 
@@ -366,7 +366,7 @@ Public Class MemberDAO
         sql.Append("DELETE * FROM [Members] WHERE ")
         sql.Append(WhereSQL)
 
-        AccessDb.GetDataTable(sql.ToString())
+        AccessDb.Update(sql.ToString())
 
     End Sub
 

@@ -163,7 +163,7 @@ Public Class RegionDAO
         sql.Append("DELETE * FROM [Regions] WHERE ")
         sql.Append(" [RegionID]=" & RegionID.ToString)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
     ' Deletes a Region object
@@ -172,7 +172,7 @@ Public Class RegionDAO
         sql.Append("DELETE * FROM [Regions] WHERE ")
         sql.Append(WhereSQL)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
 

@@ -184,7 +184,7 @@ Public Class RoleDAO
         sql.Append("DELETE * FROM [Roles] WHERE ")
         sql.Append(" [RoleID]=" & RoleID.ToString)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
     ' Deletes a Role object
@@ -193,7 +193,7 @@ Public Class RoleDAO
         sql.Append("DELETE * FROM [Roles] WHERE ")
         sql.Append(WhereSQL)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
 

@@ -156,7 +156,7 @@ Public Class UserDAO
         sql.Append("DELETE * FROM [Users] WHERE ")
         sql.Append(" [UserID]=" & UserID.ToString)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
     ' Deletes a User object
@@ -165,7 +165,7 @@ Public Class UserDAO
         sql.Append("DELETE * FROM [Users] WHERE ")
         sql.Append(WhereSQL)
 
-        AccessDb.GetDataTable(sql.ToString)
+        AccessDb.Update(sql.ToString)
     End Sub
 
 

@@ -120,7 +120,7 @@ Namespace Database.Access
             sql.Append("DELETE * FROM [UserInRoles] WHERE ")
             sql.Append(" [UserInRoleID]=" & UserInRoleID.ToString)
 
-            AccessDb.GetDataTable(sql.ToString)
+            AccessDb.Update(sql.ToString)
 
         End Sub
         Public Sub DeleteWhere(ByVal WhereSQL As String)
@@ -129,7 +129,7 @@ Namespace Database.Access
             sql.Append("DELETE * FROM [UserInRoles] WHERE ")
             sql.Append(WhereSQL)
 
-            AccessDb.GetDataTable(sql.ToString)
+            AccessDb.Update(sql.ToString)
 
         End Sub
 #End Region

@@ -148,7 +148,7 @@ Namespace Database.Access
             sql.Append("DELETE * FROM [Visitors] WHERE ")
             sql.Append(" [VisitorID]=" & VisitorID.ToString)
 
-            AccessDb.GetDataTable(sql.ToString)
+            AccessDb.Update(sql.ToString)
 
         End Sub
         Public Sub DeleteWhere(ByVal WhereSQL As String)
@@ -157,7 +157,7 @@ Namespace Database.Access
             sql.Append("DELETE * FROM [Visitors] WHERE ")
             sql.Append(WhereSQL)
 
-            AccessDb.GetDataTable(sql.ToString)
+            AccessDb.Update(sql.ToString)
 
         End Sub
 #End Region
