@@ -8,6 +8,7 @@ Imports LorreRen.Database
 Public Class FacadeTests
 
 	' Text that needs the DAOs' quoting; a text equal to another column's name goes in beside it.
+	' Keys of parents are in the 900s, apart from the records of the relation tests.
 	Private Const Quoted As String = "O'Neil said ""hi"""
 
 	Public Sub New()
@@ -53,8 +54,8 @@ Public Class FacadeTests
 	<Fact>
 	Public Sub Regions()
 		Dim facade As New RegionFacade
-		CheckFacade(New Region With {.Abbreviation = Quoted, .Name = "Abbreviation", .CountryID = 1}, New Region With {.Abbreviation = "BY", .Name = "Bavaria"},
-			Sub(x) x.CountryID = 2, "RegionID", AddressOf facade.InsertRegion, AddressOf facade.GetRegion,
+		CheckFacade(New Region With {.Abbreviation = Quoted, .Name = "Abbreviation", .CountryID = 901}, New Region With {.Abbreviation = "BY", .Name = "Bavaria"},
+			Sub(x) x.CountryID = 902, "RegionID", AddressOf facade.InsertRegion, AddressOf facade.GetRegion,
 			AddressOf facade.GetRegionArrayWhere, AddressOf facade.GetRegionTableWhere, AddressOf facade.GetAllRegions, AddressOf facade.UpdateRegion,
 			AddressOf facade.DeleteRegion)
 	End Sub
@@ -62,7 +63,7 @@ Public Class FacadeTests
 	<Fact>
 	Public Sub Addresses()
 		Dim facade As New AddressFacade
-		CheckFacade(New Address With {.Address1 = Quoted, .City = "PostalCode", .RegionID = 3}, New Address With {.City = "Munich"},
+		CheckFacade(New Address With {.Address1 = Quoted, .City = "PostalCode", .RegionID = 903}, New Address With {.City = "Munich"},
 			Sub(x) x.Phone1 = "555", "AddressID", AddressOf facade.InsertAddress, AddressOf facade.GetAddress,
 			AddressOf facade.GetAddressArrayWhere, AddressOf facade.GetAddressTableWhere, AddressOf facade.GetAllAddresses, AddressOf facade.UpdateAddress,
 			AddressOf facade.DeleteAddress)
@@ -89,7 +90,7 @@ Public Class FacadeTests
 	<Fact>
 	Public Sub MemberCommunities()
 		Dim facade As New MemberCommunityFacade
-		CheckFacade(New MemberCommunity(0, 1, True, 2), New MemberCommunity(0, 3, False, 4),
+		CheckFacade(New MemberCommunity(0, 901, True, 902), New MemberCommunity(0, 903, False, 904),
 			Sub(x) x.IsLeader = False, "MemberCommunityID", AddressOf facade.InsertMemberCommunity, AddressOf facade.GetMemberCommunity,
 			AddressOf facade.GetMemberCommunityArrayWhere, AddressOf facade.GetMemberCommunityTableWhere, AddressOf facade.GetAllMemberCommunities, AddressOf facade.UpdateMemberCommunity,
 			AddressOf facade.DeleteMemberCommunity)
@@ -116,8 +117,8 @@ Public Class FacadeTests
 	<Fact>
 	Public Sub UserInRoles()
 		Dim facade As New UserInRoleFacade
-		CheckFacade(New UserInRole(0, 1, 2), New UserInRole(0, 3, 4),
-			Sub(x) x.RoleID = 5, "UserInRoleID", AddressOf facade.InsertUserInRole, AddressOf facade.GetUserInRole,
+		CheckFacade(New UserInRole(0, 901, 902), New UserInRole(0, 903, 904),
+			Sub(x) x.RoleID = 905, "UserInRoleID", AddressOf facade.InsertUserInRole, AddressOf facade.GetUserInRole,
 			AddressOf facade.GetUserInRoleArrayWhere, AddressOf facade.GetUserInRoleTableWhere, AddressOf facade.GetAllUserInRoles, AddressOf facade.UpdateUserInRole,
 			AddressOf facade.DeleteUserInRole)
 	End Sub
@@ -126,7 +127,7 @@ Public Class FacadeTests
 	Public Sub Visitors()
 		Dim facade As New VisitorFacade
 		CheckFacade(New Visitor With {.Name = Quoted, .Email = "Number", .IsActive = True}, New Visitor With {.Name = "Bob"},
-			Sub(x) x.AddressID = 5, "VisitorID", AddressOf facade.InsertVisitor, AddressOf facade.GetVisitor,
+			Sub(x) x.AddressID = 905, "VisitorID", AddressOf facade.InsertVisitor, AddressOf facade.GetVisitor,
 			AddressOf facade.GetVisitorArrayWhere, AddressOf facade.GetVisitorTableWhere, AddressOf facade.GetAllVisitors, AddressOf facade.UpdateVisitor,
 			AddressOf facade.DeleteVisitor)
 	End Sub

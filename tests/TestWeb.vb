@@ -13,10 +13,13 @@ Public Module TestWeb
 
 	Private m_Started As Boolean = False
 
+	Public DatabaseFile As String
+
 	Public Sub Start()
 		If m_Started Then Return
 		Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 		Directory.CreateDirectory(Path.Combine(root, "App_Data"))
+		DatabaseFile = Path.Combine(root, "App_Data", "dbMembers.mdb")
 		AppDomain.CurrentDomain.SetData(".appPath", root & "/")
 		AppDomain.CurrentDomain.SetData(".appVPath", "/")
 		HttpContext.Current = New HttpContext(New SimpleWorkerRequest("default.aspx", "", New StringWriter()))
