@@ -11,7 +11,6 @@ Public Class Host
 
 	Public Sub Process(ByVal page As String, ByVal query As String)
 		HttpRuntime.ProcessRequest(New SimpleWorkerRequest(page, query, Console.Out))
-		Console.Out.Flush()
 	End Sub
 
 	Public Shared Sub Main(ByVal args() As String)
