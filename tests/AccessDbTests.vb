@@ -41,4 +41,20 @@ Public Class AccessDbTests
 		Assert.Null(AccessDb.GetScalar("SELECT [Name] FROM [Users] WHERE [UserID]=-5"))
 	End Sub
 
+	<Fact>
+	Public Sub FailedSqlLeavesNoConnectionOpen()
+		' Connections that only wait for the garbage collector are closed first.
+		GC.Collect() : GC.WaitForPendingFinalizers()
+		Dim open As Integer = DatabaseHandles()
+		Assert.ThrowsAny(Of Exception)(Function() AccessDb.Update("UPDATE [Users] SET [Missing]=1"))
+		Assert.ThrowsAny(Of Exception)(Function() AccessDb.Insert("INSERT INTO [Users] ([Missing]) VALUES (1)", True))
+		Assert.ThrowsAny(Of Exception)(Function() AccessDb.GetScalar("SELECT [Missing] FROM [Users]"))
+		Assert.Equal(open, DatabaseHandles())
+	End Sub
+
+	' The process's open file handles on the database file.
+	Private Shared Function DatabaseHandles() As Integer
+		Return Array.FindAll(IO.Directory.GetFiles("/proc/self/fd"), Function(fd) Mono.Unix.UnixPath.TryReadLink(fd) = TestWeb.DatabaseFile).Length
+	End Function
+
 End Class

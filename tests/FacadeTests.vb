@@ -37,6 +37,7 @@ Public Class FacadeTests
 		Assert.Contains(second.ToString(), all)
 
 		delete(firstID)
+		Assert.Null(getOne(firstID))
 		all = getAll().ConvertAll(Function(x) x.ToString())
 		Assert.DoesNotContain(first.ToString(), all)
 		Assert.Contains(second.ToString(), all)

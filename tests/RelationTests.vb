@@ -41,7 +41,7 @@ Public Class RelationTests
 	End Sub
 
 	<Fact>
-	Public Sub ParentStaysNothingWhileItsKeyIsZero()
+	Public Sub ParentStaysNothingWhileItsKeyFindsNoRow()
 		Assert.Null(New Address().Region)
 		Assert.Null(New Region().Country)
 		Assert.Null(New Community().Address)
@@ -53,6 +53,7 @@ Public Class RelationTests
 		Assert.Null(New UserInRole().Role)
 		Assert.Null(New UserInRole().User)
 		Assert.Null(New Visitor().Address)
+		Assert.Null(New Visitor With {.AddressID = Integer.MaxValue}.Address)
 	End Sub
 
 End Class

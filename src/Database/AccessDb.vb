@@ -40,10 +40,12 @@ Namespace Database.Access
 
 			command.CommandText = sql
 			connection.Open()
-			numRows = command.ExecuteNonQuery
-
-			connection.Close()
-			connection.Dispose()
+			Try
+				numRows = command.ExecuteNonQuery
+			Finally
+				connection.Close()
+				connection.Dispose()
+			End Try
 
 			Return numRows
 		End Function
@@ -65,17 +67,19 @@ Namespace Database.Access
 			command.CommandText = sql
 
 			connection.Open()
-			command.ExecuteNonQuery()
+			Try
+				command.ExecuteNonQuery()
 
-			' The identity query must run on the same open connection as the insert, before Close,
-			' because @@IDENTITY is kept per connection. When GetID is False, the result is -1.
-			If GetID Then
-				command.CommandText = "SELECT @@IDENTITY"
-				id = CLng(command.ExecuteScalar)
-			End If
-
-			connection.Close()
-			connection.Dispose()
+				' The identity query must run on the same open connection as the insert, before Close,
+				' because @@IDENTITY is kept per connection. When GetID is False, the result is -1.
+				If GetID Then
+					command.CommandText = "SELECT @@IDENTITY"
+					id = CLng(command.ExecuteScalar)
+				End If
+			Finally
+				connection.Close()
+				connection.Dispose()
+			End Try
 
 			Return id
 		End Function
@@ -132,9 +136,13 @@ Namespace Database.Access
 
 			connection.Open()
 			' The result is the first column of the first row, or Nothing when no row comes back.
-			Dim obj As Object = command.ExecuteScalar()
-			connection.Close()
-			connection.Dispose()
+			Dim obj As Object = Nothing
+			Try
+				obj = command.ExecuteScalar()
+			Finally
+				connection.Close()
+				connection.Dispose()
+			End Try
 
 			Return obj
 		End Function

@@ -208,7 +208,8 @@ Namespace Common.Business
             If m_RegionID > 0 Then
                 Dim _facade As New LorreRen.Database.RegionFacade
                 Dim _where As String = "[RegionID]=" & m_RegionID.ToString
-                m_Region = _facade.GetRegionArrayWhere(_where)(0)
+                Dim _found() As Region = _facade.GetRegionArrayWhere(_where)
+                If _found.Length > 0 Then m_Region = _found(0)
             End If
         End Sub
 #End Region

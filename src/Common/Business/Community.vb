@@ -377,8 +377,10 @@ Public Class Community
         End If
         Dim facem As New Database.AddressFacade
         Dim query As String = "[AddressID]=" & m_AddressID.ToString()
-        ' Only the first match is kept, and any later matches are ignored.
-        m_Address = facem.GetAddressArrayWhere(query)(0)
+        ' Only the first match is kept, and any later matches are ignored. With none, Address
+        ' stays Nothing.
+        Dim found() As Address = facem.GetAddressArrayWhere(query)
+        If found.Length > 0 Then m_Address = found(0)
     End Sub
 
 #End Region

@@ -387,8 +387,9 @@ Public Class Member
         End If
         Dim facem As New Database.AddressFacade
         Dim query As String = "[AddressID]=" & m_AddressID.ToString()
-        ' Only the first match is kept.
-        m_Address = facem.GetAddressArrayWhere(query)(0)
+        ' Only the first match is kept. With none, Address stays Nothing.
+        Dim found() As Address = facem.GetAddressArrayWhere(query)
+        If found.Length > 0 Then m_Address = found(0)
     End Sub
 
     Private m_User As User
@@ -401,8 +402,9 @@ Public Class Member
         End If
         Dim facem As New Database.UserFacade
         Dim query As String = "[UserID]=" & m_UserID.ToString()
-        ' Only the first match is kept.
-        m_User = facem.GetUserArrayWhere(query)(0)
+        ' Only the first match is kept. With none, User stays Nothing.
+        Dim found() As User = facem.GetUserArrayWhere(query)
+        If found.Length > 0 Then m_User = found(0)
     End Sub
 
 #End Region

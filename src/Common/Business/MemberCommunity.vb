@@ -170,9 +170,8 @@ Namespace Common.Business
                 ' For m_CommunityID = 42 this gives "[CommunityID]=42".
                 Dim whereClause As String = "[CommunityID]=" + m_CommunityID.ToString()
                 Dim tmp() As Community = facade.GetCommunityArrayWhere(whereClause)
-                ' Only the first match is kept. An empty result array makes tmp(0) throw
-                ' IndexOutOfRangeException.
-                m_Community = tmp(0)
+                ' Only the first match is kept. With an empty result array Community stays Nothing.
+                If tmp.Length > 0 Then m_Community = tmp(0)
 
             End If
         End Sub
@@ -187,7 +186,7 @@ Namespace Common.Business
                 ' For m_MemberID = 7 this gives "[MemberID]=7".
                 Dim whereClause As String = "[MemberID]=" + m_MemberID.ToString()
                 Dim tmp() As Member = facade.GetMemberArrayWhere(whereClause)
-                m_Member = tmp(0)
+                If tmp.Length > 0 Then m_Member = tmp(0)
 
             End If
         End Sub

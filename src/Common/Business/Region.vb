@@ -204,9 +204,8 @@ Namespace Common.Business
                 Dim facade As Database.CountryFacade = New Database.CountryFacade()
                 Dim whereClause As String = "[CountryID]=" + m_CountryID.ToString()
                 Dim tmp() As Country = facade.GetCountryArrayWhere(whereClause)
-                ' Only the first match is kept. An empty result array makes tmp(0) throw
-                ' IndexOutOfRangeException.
-                m_Country = tmp(0)
+                ' Only the first match is kept. With an empty result array Country stays Nothing.
+                If tmp.Length > 0 Then m_Country = tmp(0)
 
             End If
         End Sub

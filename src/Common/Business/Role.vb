@@ -256,9 +256,8 @@ Namespace Common.Business
                 ' For m_CommunityID = 42 this gives "[CommunityID]=42".
                 Dim whereClause As String = "[CommunityID]=" + m_CommunityID.ToString()
                 Dim tmp() As Community = facade.GetCommunityArrayWhere(whereClause)
-                ' Only the first match is kept. An empty result array makes tmp(0) throw
-                ' IndexOutOfRangeException.
-                m_Community = tmp(0)
+                ' Only the first match is kept. With an empty result array Community stays Nothing.
+                If tmp.Length > 0 Then m_Community = tmp(0)
 
             End If
         End Sub

@@ -153,9 +153,8 @@ Namespace Common.Business
                 ' For m_RoleID = 3 this gives "[RoleID]=3".
                 Dim whereClause As String = "[RoleID]=" + m_RoleID.ToString()
                 Dim tmp() As Role = facade.GetRoleArrayWhere(whereClause)
-                ' Only the first match is kept. An empty result array makes tmp(0) throw
-                ' IndexOutOfRangeException.
-                m_Role = tmp(0)
+                ' Only the first match is kept. With an empty result array Role stays Nothing.
+                If tmp.Length > 0 Then m_Role = tmp(0)
 
             End If
         End Sub
@@ -169,9 +168,8 @@ Namespace Common.Business
                 Dim facade As Database.UserFacade = New Database.UserFacade()
                 Dim whereClause As String = "[UserID]=" + m_UserID.ToString()
                 Dim tmp() As User = facade.GetUserArrayWhere(whereClause)
-                ' Only the first match is kept. An empty result array makes tmp(0) throw
-                ' IndexOutOfRangeException.
-                m_User = tmp(0)
+                ' Only the first match is kept. With an empty result array User stays Nothing.
+                If tmp.Length > 0 Then m_User = tmp(0)
 
             End If
         End Sub

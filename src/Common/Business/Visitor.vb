@@ -162,11 +162,13 @@ Namespace Common.Business
 
 			' Only a positive AddressID triggers a lookup. At 0 or below, Address stays Nothing
 			' and every later read repeats this check. For AddressID 42 the criteria text is
-			' "[AddressID]=42", and the first element of the returned array is kept.
+			' "[AddressID]=42", and the first element of the returned array is kept. With no
+			' element, Address stays Nothing.
 			If m_AddressID > 0 Then
 				Dim facade As New LorreRen.Database.AddressFacade
 				Dim criteria As String = "[AddressID]=" & m_AddressID.ToString
-				m_Address = facade.GetAddressArrayWhere(criteria)(0)
+				Dim found() As Address = facade.GetAddressArrayWhere(criteria)
+				If found.Length > 0 Then m_Address = found(0)
 			End If
 
 		End Sub

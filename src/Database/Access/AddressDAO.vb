@@ -23,6 +23,7 @@ Public Class AddressDAO
         SQL.Append(" [AddressID]=" + AddressID.ToString())
         Dim dt As DataTable = AccessDb.GetDataTable(SQL.ToString())
         Dim dr As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         dr = dt.Rows(0)
 		Dim biz As New Address()
 

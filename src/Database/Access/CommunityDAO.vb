@@ -29,6 +29,7 @@ Namespace Database.Access
 
 			'Now create a business object representing this record, and populate properties.
 			Dim row As DataRow = Nothing
+			If dt.Rows.Count = 0 Then Return Nothing
 			row = dt.Rows(0)
 
 			'Create instance of business component.
@@ -191,13 +192,13 @@ Namespace Database.Access
 			sql.Append(") VALUES ( ")
 			sql.Append("'" & biz.AddressID.ToString & "'")
 			sql.Append(", ")
-			sql.Append("'" & biz.DateStamp.ToString & "'")
+			sql.Append("'" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
 			sql.Append(", ")
 			sql.Append(Chr(34) & biz.Description.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34))
 			sql.Append(", ")
 			sql.Append(Chr(34) & biz.Email.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34))
 			sql.Append(", ")
-			sql.Append("'" & biz.Established.ToString & "'")
+			sql.Append("'" & biz.Established.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
 			sql.Append(", ")
 			sql.Append("'" & biz.Extension.ToString & "'")
 			sql.Append(", ")
@@ -235,10 +236,10 @@ Namespace Database.Access
 			sql.Append("UPDATE [Communities] ")
 			sql.Append(" SET ")
 			sql.Append(" [AddressID]='" & biz.AddressID.ToString & "', ")
-			sql.Append(" [DateStamp]='" & biz.DateStamp.ToString & "', ")
+			sql.Append(" [DateStamp]='" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', ")
 			sql.Append(" [Description]=" & Chr(34) & biz.Description.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34) & ", ")
 			sql.Append(" [Email]=" & Chr(34) & biz.Email.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34) & ", ")
-			sql.Append(" [Established]='" & biz.Established.ToString & "', ")
+			sql.Append(" [Established]='" & biz.Established.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', ")
 			sql.Append(" [Extension]='" & biz.Extension.ToString & "', ")
 			sql.Append(" [History]=" & Chr(34) & biz.History.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34) & ", ")
 			sql.Append(" [LogoURL]=" & Chr(34) & biz.LogoURL.ToString.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34) & ", ")

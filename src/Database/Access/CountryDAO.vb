@@ -29,6 +29,7 @@ Namespace Database.Access
 
 			'Now create a business object representing this record, and populate properties.
 			Dim row As DataRow = Nothing
+			If dt.Rows.Count = 0 Then Return Nothing
 			row = dt.Rows(0)
 
 			'Create instance of business component.

@@ -20,7 +20,7 @@ Public Class MemberCommunityDAO
     '  ***********************************************************
     '   Function Name: GetByPrimaryKey
     '  Parameters: MemberCommunityID
-    '   Returns: MemberCommunity class
+    '   Returns: MemberCommunity class, or Nothing when no record has that key
     '
     '   Description: Returns an instance of the MemberCommunity Business class
     '  using the supplied primary key.
@@ -36,6 +36,7 @@ Public Class MemberCommunityDAO
         Dim dt As DataTable = AccessDb.GetDataTable(sql.ToString())
 
         Dim row As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         row = dt.Rows(0)
 
         Dim biz As New MemberCommunity

@@ -28,7 +28,7 @@ Public Class MemberDAO
     '  ***********************************************************
     '   Function Name: GetByPrimaryKey
     '  Parameters: MemberID
-    '   Returns: Member class
+    '   Returns: Member class, or Nothing when no record has that key
     '
     '   Description: Returns an instance of the Member Business class
     '  using the supplied primary key.
@@ -44,6 +44,7 @@ Public Class MemberDAO
         Dim dt As DataTable = AccessDb.GetDataTable(sql.ToString())
 
         Dim row As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         row = dt.Rows(0)
 
         Dim biz As New Member
@@ -248,11 +249,11 @@ Public Class MemberDAO
         sql.Append(", ")
         sql.Append("""" + SqlText(biz.Biography.ToString) + """")
         sql.Append(", ")
-        sql.Append("'" + biz.BirthDate.ToString + "'")
+        sql.Append("'" + biz.BirthDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "'")
         sql.Append(", ")
         sql.Append("""" + SqlText(biz.Comment.ToString) + """")
         sql.Append(", ")
-        sql.Append("'" + biz.DateStamp.ToString + "'")
+        sql.Append("'" + biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "'")
         sql.Append(", ")
         sql.Append("""" + SqlText(biz.Email.ToString) + """")
         sql.Append(", ")
@@ -264,7 +265,7 @@ Public Class MemberDAO
         sql.Append(", ")
         sql.Append("" & biz.IsLocked.ToString & "")
         sql.Append(", ")
-        sql.Append("'" + biz.LastLoginDate.ToString + "'")
+        sql.Append("'" + biz.LastLoginDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "'")
         sql.Append(", ")
         sql.Append("""" + SqlText(biz.Name.ToString) + """")
         sql.Append(", ")
@@ -308,15 +309,15 @@ Public Class MemberDAO
         sql.Append(" [AddressID]='" + biz.AddressID.ToString + "', ")
         sql.Append(" [Answer]=""" + SqlText(biz.Answer.ToString) + """, ")
         sql.Append(" [Biography]=""" + SqlText(biz.Biography.ToString) + """, ")
-        sql.Append(" [BirthDate]='" + biz.BirthDate.ToString + "', ")
+        sql.Append(" [BirthDate]='" + biz.BirthDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "', ")
         sql.Append(" [Comment]=""" + SqlText(biz.Comment.ToString) + """, ")
-        sql.Append(" [DateStamp]='" + biz.DateStamp.ToString + "', ")
+        sql.Append(" [DateStamp]='" + biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "', ")
         sql.Append(" [Email]=""" + SqlText(biz.Email.ToString) + """, ")
         sql.Append(" [Extension]='" + biz.Extension.ToString + "', ")
         sql.Append(" [IsActive]=" + biz.IsActive.ToString + ", ")
         sql.Append(" [IsApproved]=" + biz.IsApproved.ToString + ", ")
         sql.Append(" [IsLocked]=" + biz.IsLocked.ToString + ", ")
-        sql.Append(" [LastLoginDate]='" + biz.LastLoginDate.ToString + "', ")
+        sql.Append(" [LastLoginDate]='" + biz.LastLoginDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "', ")
         sql.Append(" [Name]=""" + SqlText(biz.Name.ToString) + """, ")
         sql.Append(" [Notes]=""" + SqlText(biz.Notes.ToString) + """, ")
         sql.Append(" [Number]=""" + SqlText(biz.Number.ToString) + """, ")

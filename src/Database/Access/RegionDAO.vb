@@ -42,6 +42,7 @@ Public Class RegionDAO
         Dim dt As DataTable = AccessDb.GetDataTable(sql.ToString)
 
         Dim row As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         row = dt.Rows(0)
         Dim obj As Region = New Region
          obj.RegionID = CType(dbUtility.NullToZero(row("RegionID")),Integer)

@@ -42,6 +42,7 @@ Public Class RoleDAO
         Dim dt As DataTable = AccessDb.GetDataTable(sql.ToString)
 
         Dim row As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         row = dt.Rows(0)
         Dim obj As Role = New Role
          obj.RoleID = CType(dbUtility.NullToZero(row("RoleID")),Integer)
@@ -145,13 +146,13 @@ Public Class RoleDAO
         sql.Append(", ")
         sql.Append(ControlChars.Quote & biz.Description.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote)
         sql.Append(", ")
-        sql.Append("'" & biz.Expiration.ToString & "'")
+        sql.Append("'" & biz.Expiration.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
         sql.Append(", ")
         sql.Append("" & biz.IsManager.ToString & "")
         sql.Append(", ")
         sql.Append(ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote)
         sql.Append(", ")
-        sql.Append("'" & biz.StartDate.ToString & "'")
+        sql.Append("'" & biz.StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
         sql.Append(")")
 
         Dim result As Integer = CType(AccessDb.Insert(sql.ToString,true),Integer)
@@ -168,10 +169,10 @@ Public Class RoleDAO
         sql.Append(" SET ")
   	    sql.Append(" [CommunityID]=" & "'" & biz.CommunityID.ToString  & "'" & ", ")
  	    sql.Append(" [Description]=" & ControlChars.Quote & biz.Description.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)  & ControlChars.Quote & ", ")
- 	    sql.Append(" [Expiration]=" & "'" & biz.Expiration.ToString  & "'" & ", ")
+ 	    sql.Append(" [Expiration]=" & "'" & biz.Expiration.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)  & "'" & ", ")
         sql.Append(" [IsManager]=" & biz.IsManager.ToString & ", ")
  	    sql.Append(" [Name]=" & ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)  & ControlChars.Quote & ", ")
- 	    sql.Append(" [StartDate]=" & "'" & biz.StartDate.ToString  & "'" & " ")
+ 	    sql.Append(" [StartDate]=" & "'" & biz.StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)  & "'" & " ")
         sql.Append(" WHERE [RoleID]=" & biz.RoleID.ToString)
 
         AccessDb.Update(sql.ToString)

@@ -42,6 +42,7 @@ Public Class UserDAO
         Dim dt As DataTable = AccessDb.GetDataTable(sql.ToString)
 
         Dim row As DataRow = Nothing
+        If dt.Rows.Count = 0 Then Return Nothing
         row = dt.Rows(0)
         Dim obj As User = New User
          obj.UserID = CType(dbUtility.NullToZero(row("UserID")),Integer)
@@ -125,7 +126,7 @@ Public Class UserDAO
  		sql.Append("[DateStamp], ")
 		sql.Append("[Name] ")
 		sql.Append(") VALUES ( ")
-        sql.Append("'" & biz.DateStamp.ToString & "'")
+        sql.Append("'" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
         sql.Append(", ")
         sql.Append(ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote)
         sql.Append(")")
@@ -142,7 +143,7 @@ Public Class UserDAO
 
         sql.Append("UPDATE [Users] ")
         sql.Append(" SET ")
- 	    sql.Append(" [DateStamp]=" & "'" & biz.DateStamp.ToString  & "'" & ", ")
+ 	    sql.Append(" [DateStamp]=" & "'" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)  & "'" & ", ")
  	    sql.Append(" [Name]=" & ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)  & ControlChars.Quote & " ")
         sql.Append(" WHERE [UserID]=" & biz.UserID.ToString)
 

@@ -23,6 +23,7 @@ Namespace Database.Access
             Dim _table As DataTable = AccessDb.GetDataTable(sql.ToString)
             Dim _row As DataRow = Nothing
 
+            If _table.Rows.Count = 0 Then Return Nothing
             _row = _table.Rows(0)
 
             Dim _newUserInRole As New UserInRole

@@ -23,6 +23,7 @@ Namespace Database.Access
             Dim _table As DataTable = AccessDb.GetDataTable(sql.ToString)
             Dim _row As DataRow = Nothing
 
+            If _table.Rows.Count = 0 Then Return Nothing
             _row = _table.Rows(0)
 
             Dim _newVisitor As New Visitor
@@ -114,7 +115,7 @@ Namespace Database.Access
 
             sql.Append("'" & biz.AddressID.ToString & "'")
             sql.Append(", ")
-            sql.Append("'" & biz.DateStamp.ToString & "'")
+            sql.Append("'" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
             sql.Append(", ")
             sql.Append("""" & biz.Email.ToString.Replace("""", """""") & """")
             sql.Append(", ")
@@ -133,7 +134,7 @@ Namespace Database.Access
             sql.Append("UPDATE [Visitors] ")
             sql.Append(" SET ")
             sql.Append(" [AddressID]='" & biz.AddressID.ToString & "', ")
-            sql.Append(" [DateStamp]='" & biz.DateStamp.ToString & "', ")
+            sql.Append(" [DateStamp]='" & biz.DateStamp.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "', ")
             sql.Append(" [Email]=""" & biz.Email.ToString.Replace("""", """""") & """, ")
             sql.Append(" [IsActive]=" & biz.IsActive.ToString & ", ")
             sql.Append(" [Name]=""" & biz.Name.ToString.Replace("""", """""") & """, ")
