@@ -51,7 +51,7 @@ Public Class AddressDAO
         Dim dr As DataRow = Nothing
         Dim i As Integer = 0
         Dim biz As Address
-        Dim cBizables As New ArrayList
+        Dim list As New ArrayList
         While (i <= dt.Rows.Count - 1)
             dr = dt.Rows(i)
             biz = New Address()
@@ -68,10 +68,10 @@ Public Class AddressDAO
             biz.PostalCode = dbUtility.NullToString(dr("PostalCode"))
             biz.RegionID = CInt(dbUtility.NullToZero(dr("RegionID")))
 
-            cBizables.Add(biz)
+            list.Add(biz)
             i += 1
         End While
-        Return CType(cBizables.ToArray(GetType(Address)), Address())
+        Return CType(list.ToArray(GetType(Address)), Address())
     End Function
 
     Public Function GetAddressesTableWhere(ByVal WhereSQL As String) As DataTable
@@ -92,7 +92,7 @@ Public Class AddressDAO
 		Dim dr As DataRow = Nothing
 		Dim i As Integer = 0
 		Dim biz As Address
-		Dim cBizables As New List(Of Address)
+		Dim list As New List(Of Address)
 		While (i <= dt.Rows.Count - 1)
 			dr = dt.Rows(i)
 			biz = New Address()
@@ -109,10 +109,10 @@ Public Class AddressDAO
         biz.PostalCode = dbUtility.NullToString(dr("PostalCode"))
         biz.RegionID = CInt(dbUtility.NullToZero(dr("RegionID")))
 
-			cBizables.Add(biz)
+			list.Add(biz)
 			i += 1
 		End While
-		Return cBizables
+		Return list
 	End Function
 
     Public Function Insert(ByVal biz As Address) As Integer
@@ -193,7 +193,7 @@ Public Class AddressDAO
         SQL.Append(" WHERE ")
         SQL.Append(" [Communities].[AddressID]=" + biz.AddressID.ToString())
         Dim dt As DataTable = AccessDb.GetDataTable(SQL.ToString())
-        Dim a As New ArrayList
+        Dim list As New ArrayList
         Dim i As Integer = 0
         While (i <= dt.Rows.Count - 1)
             Dim dr As DataRow = dt.Rows(i)
@@ -215,10 +215,10 @@ Public Class AddressDAO
             Dim Recurrence As String = dbUtility.NullToString(dr("Recurrence"))
             Dim Scripture As String = dbUtility.NullToString(dr("Scripture"))
             Dim WebURL As String = dbUtility.NullToString(dr("WebURL"))
-            a.Add(New Community(communityID, AddressID, DateStamp, Description, Email, Established, Extension, History, LogoURL, Mission, Motto, Name, ParentID, Phone, Purpose, Recurrence, Scripture, WebURL))
+            list.Add(New Community(communityID, AddressID, DateStamp, Description, Email, Established, Extension, History, LogoURL, Mission, Motto, Name, ParentID, Phone, Purpose, Recurrence, Scripture, WebURL))
             i = i + 1
         End While
-        Return a
+        Return list
     End Function
 
     Public Function GetMembers(ByVal biz As Address) As ArrayList
@@ -227,7 +227,7 @@ Public Class AddressDAO
         SQL.Append(" WHERE ")
         SQL.Append(" [Members].[AddressID]=" + biz.AddressID.ToString())
         Dim dt As DataTable = AccessDb.GetDataTable(SQL.ToString())
-        Dim a As New ArrayList
+        Dim list As New ArrayList
         Dim i As Integer = 0
         While (i <= dt.Rows.Count - 1)
             Dim dr As DataRow = dt.Rows(i)
@@ -253,10 +253,10 @@ Public Class AddressDAO
             Dim Question As String = dbUtility.NullToString(dr("Question"))
             Dim Title As String = dbUtility.NullToString(dr("Title"))
             Dim UserID As Integer = CInt(dbUtility.NullToZero(dr("UserID")))
-            a.Add(New Member(MemberID, AddressID, Answer, Biography, BirthDate, Comment, DateStamp, Email, Extension, IsActive, IsApproved, IsLocked, LastLoginDate, Name, Notes, Number, Password, Phone, PictureURL, Question, Title, UserID))
+            list.Add(New Member(MemberID, AddressID, Answer, Biography, BirthDate, Comment, DateStamp, Email, Extension, IsActive, IsApproved, IsLocked, LastLoginDate, Name, Notes, Number, Password, Phone, PictureURL, Question, Title, UserID))
             i = i + 1
         End While
-        Return a
+        Return list
     End Function
 
 
