@@ -46,9 +46,9 @@ Public Class RegionDAO
         row = dt.Rows(0)
         Dim obj As Region = New Region
          obj.RegionID = CType(dbUtility.NullToZero(row("RegionID")),Integer)
-         obj.Abbreviation = CType(dbUtility.NullToString(row("Abbreviation")), String)
+         obj.Abbreviation = dbUtility.NullToString(row("Abbreviation"))
          obj.CountryID = CType(dbUtility.NullToZero(row("CountryID")),Integer)
-         obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+         obj.Name = dbUtility.NullToString(row("Name"))
 
         Return obj
     End Function
@@ -71,9 +71,9 @@ Public Class RegionDAO
             row = dt.Rows(i)
              Dim obj As Region = New Region
              obj.RegionID = CType(dbUtility.NullToZero(row("RegionID")),Integer)
-             obj.Abbreviation = CType(dbUtility.NullToString(row("Abbreviation")), String)
+             obj.Abbreviation = dbUtility.NullToString(row("Abbreviation"))
              obj.CountryID = CType(dbUtility.NullToZero(row("CountryID")),Integer)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+             obj.Name = dbUtility.NullToString(row("Name"))
 			objCol.Add(obj)
 			i+=1
 		Loop
@@ -110,9 +110,9 @@ Public Class RegionDAO
             row = dt.Rows(i)
              Dim obj As Region = New Region
              obj.RegionID = CType(dbUtility.NullToZero(row("RegionID")),Integer)
-             obj.Abbreviation = CType(dbUtility.NullToString(row("Abbreviation")), String)
+             obj.Abbreviation = dbUtility.NullToString(row("Abbreviation"))
              obj.CountryID = CType(dbUtility.NullToZero(row("CountryID")),Integer)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+             obj.Name = dbUtility.NullToString(row("Name"))
             objCol.Add(obj)
             i+=1
         Loop
@@ -201,15 +201,15 @@ Public Class RegionDAO
 		Do While i <= dt.Rows.Count -1
 			row = dt.Rows(i)
 			Dim AddressID as Integer = CType(dbUtility.NullToZero(row("AddressID")),Integer)
-			Dim Address1 as String = CType(dbUtility.NullToString(row("Address1")),String)
-			Dim Address2 as String = CType(dbUtility.NullToString(row("Address2")),String)
-			Dim Address3 as String = CType(dbUtility.NullToString(row("Address3")),String)
-			Dim City as String = CType(dbUtility.NullToString(row("City")),String)
-			Dim Fax1 as String = CType(dbUtility.NullToString(row("Fax1")),String)
-			Dim Fax2 as String = CType(dbUtility.NullToString(row("Fax2")),String)
-			Dim Phone1 as String = CType(dbUtility.NullToString(row("Phone1")),String)
-			Dim Phone2 as String = CType(dbUtility.NullToString(row("Phone2")),String)
-			Dim PostalCode as String = CType(dbUtility.NullToString(row("PostalCode")),String)
+			Dim Address1 as String = dbUtility.NullToString(row("Address1"))
+			Dim Address2 as String = dbUtility.NullToString(row("Address2"))
+			Dim Address3 as String = dbUtility.NullToString(row("Address3"))
+			Dim City as String = dbUtility.NullToString(row("City"))
+			Dim Fax1 as String = dbUtility.NullToString(row("Fax1"))
+			Dim Fax2 as String = dbUtility.NullToString(row("Fax2"))
+			Dim Phone1 as String = dbUtility.NullToString(row("Phone1"))
+			Dim Phone2 as String = dbUtility.NullToString(row("Phone2"))
+			Dim PostalCode as String = dbUtility.NullToString(row("PostalCode"))
             Dim RegionID2 As Integer = CType(dbUtility.NullToZero(row("RegionID")), Integer)
 			objCol.Add(New Address(AddressID,Address1,Address2,Address3,City,Fax1,Fax2,Phone1,Phone2,PostalCode,RegionID2))
 			i+=1

@@ -47,11 +47,11 @@ Public Class RoleDAO
         Dim obj As Role = New Role
          obj.RoleID = CType(dbUtility.NullToZero(row("RoleID")),Integer)
          obj.CommunityID = CType(dbUtility.NullToZero(row("CommunityID")),Integer)
-         obj.Description = CType(dbUtility.NullToString(row("Description")), String)
-         obj.Expiration = CType(dbUtility.NullToDate(row("Expiration")), DateTime)
-         obj.IsManager = CType(dbUtility.NullToBool(row("IsManager")),Boolean)
-         obj.Name = CType(dbUtility.NullToString(row("Name")), String)
-         obj.StartDate = CType(dbUtility.NullToDate(row("StartDate")), DateTime)
+         obj.Description = dbUtility.NullToString(row("Description"))
+         obj.Expiration = dbUtility.NullToDate(row("Expiration"))
+         obj.IsManager = dbUtility.NullToBool(row("IsManager"))
+         obj.Name = dbUtility.NullToString(row("Name"))
+         obj.StartDate = dbUtility.NullToDate(row("StartDate"))
 
         Return obj
     End Function
@@ -75,11 +75,11 @@ Public Class RoleDAO
              Dim obj As Role = New Role
              obj.RoleID = CType(dbUtility.NullToZero(row("RoleID")),Integer)
              obj.CommunityID = CType(dbUtility.NullToZero(row("CommunityID")),Integer)
-             obj.Description = CType(dbUtility.NullToString(row("Description")), String)
-             obj.Expiration = CType(dbUtility.NullToDate(row("Expiration")), DateTime)
-             obj.IsManager = CType(dbUtility.NullToBool(row("IsManager")),Boolean)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
-             obj.StartDate = CType(dbUtility.NullToDate(row("StartDate")), DateTime)
+             obj.Description = dbUtility.NullToString(row("Description"))
+             obj.Expiration = dbUtility.NullToDate(row("Expiration"))
+             obj.IsManager = dbUtility.NullToBool(row("IsManager"))
+             obj.Name = dbUtility.NullToString(row("Name"))
+             obj.StartDate = dbUtility.NullToDate(row("StartDate"))
 			objCol.Add(obj)
 			i+=1
 		Loop
@@ -117,11 +117,11 @@ Public Class RoleDAO
              Dim obj As Role = New Role
              obj.RoleID = CType(dbUtility.NullToZero(row("RoleID")),Integer)
              obj.CommunityID = CType(dbUtility.NullToZero(row("CommunityID")),Integer)
-             obj.Description = CType(dbUtility.NullToString(row("Description")), String)
-             obj.Expiration = CType(dbUtility.NullToDate(row("Expiration")), DateTime)
-             obj.IsManager = CType(dbUtility.NullToBool(row("IsManager")),Boolean)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
-             obj.StartDate = CType(dbUtility.NullToDate(row("StartDate")), DateTime)
+             obj.Description = dbUtility.NullToString(row("Description"))
+             obj.Expiration = dbUtility.NullToDate(row("Expiration"))
+             obj.IsManager = dbUtility.NullToBool(row("IsManager"))
+             obj.Name = dbUtility.NullToString(row("Name"))
+             obj.StartDate = dbUtility.NullToDate(row("StartDate"))
             objCol.Add(obj)
             i+=1
         Loop

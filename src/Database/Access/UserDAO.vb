@@ -46,8 +46,8 @@ Public Class UserDAO
         row = dt.Rows(0)
         Dim obj As User = New User
          obj.UserID = CType(dbUtility.NullToZero(row("UserID")),Integer)
-         obj.DateStamp = CType(dbUtility.NullToDate(row("DateStamp")), DateTime)
-         obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+         obj.DateStamp = dbUtility.NullToDate(row("DateStamp"))
+         obj.Name = dbUtility.NullToString(row("Name"))
 
         Return obj
     End Function
@@ -70,8 +70,8 @@ Public Class UserDAO
             row = dt.Rows(i)
              Dim obj As User = New User
              obj.UserID = CType(dbUtility.NullToZero(row("UserID")),Integer)
-             obj.DateStamp = CType(dbUtility.NullToDate(row("DateStamp")), DateTime)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+             obj.DateStamp = dbUtility.NullToDate(row("DateStamp"))
+             obj.Name = dbUtility.NullToString(row("Name"))
 			objCol.Add(obj)
 			i+=1
 		Loop
@@ -108,8 +108,8 @@ Public Class UserDAO
             row = dt.Rows(i)
              Dim obj As User = New User
              obj.UserID = CType(dbUtility.NullToZero(row("UserID")),Integer)
-             obj.DateStamp = CType(dbUtility.NullToDate(row("DateStamp")), DateTime)
-             obj.Name = CType(dbUtility.NullToString(row("Name")), String)
+             obj.DateStamp = dbUtility.NullToDate(row("DateStamp"))
+             obj.Name = dbUtility.NullToString(row("Name"))
             objCol.Add(obj)
             i+=1
         Loop
@@ -195,25 +195,25 @@ Public Class UserDAO
 			row = dt.Rows(i)
 			Dim MemberID as Integer = CType(dbUtility.NullToZero(row("MemberID")),Integer)
 			Dim AddressID as Integer = CType(dbUtility.NullToZero(row("AddressID")),Integer)
-			Dim Answer as String = CType(dbUtility.NullToString(row("Answer")),String)
-			Dim Biography as String = CType(dbUtility.NullToString(row("Biography")),String)
-			Dim BirthDate as DateTime = CType(dbUtility.NullToDate(row("BirthDate")),DateTime)
-			Dim Comment as String = CType(dbUtility.NullToString(row("Comment")),String)
-			Dim DateStamp as DateTime = CType(dbUtility.NullToDate(row("DateStamp")),DateTime)
-			Dim Email as String = CType(dbUtility.NullToString(row("Email")),String)
+			Dim Answer as String = dbUtility.NullToString(row("Answer"))
+			Dim Biography as String = dbUtility.NullToString(row("Biography"))
+			Dim BirthDate as DateTime = dbUtility.NullToDate(row("BirthDate"))
+			Dim Comment as String = dbUtility.NullToString(row("Comment"))
+			Dim DateStamp as DateTime = dbUtility.NullToDate(row("DateStamp"))
+			Dim Email as String = dbUtility.NullToString(row("Email"))
 			Dim Extension as Integer = CType(dbUtility.NullToZero(row("Extension")),Integer)
-			Dim IsActive as Boolean = CType(dbUtility.NullToBool(row("IsActive")),Boolean)
-			Dim IsApproved as Boolean = CType(dbUtility.NullToBool(row("IsApproved")),Boolean)
-			Dim IsLocked as Boolean = CType(dbUtility.NullToBool(row("IsLocked")),Boolean)
-			Dim LastLoginDate as DateTime = CType(dbUtility.NullToDate(row("LastLoginDate")),DateTime)
-			Dim Name as String = CType(dbUtility.NullToString(row("Name")),String)
-			Dim Notes as String = CType(dbUtility.NullToString(row("Notes")),String)
-			Dim Number as String = CType(dbUtility.NullToString(row("Number")),String)
-			Dim Password as String = CType(dbUtility.NullToString(row("Password")),String)
-			Dim Phone as String = CType(dbUtility.NullToString(row("Phone")),String)
-			Dim PictureURL as String = CType(dbUtility.NullToString(row("PictureURL")),String)
-			Dim Question as String = CType(dbUtility.NullToString(row("Question")),String)
-			Dim Title as String = CType(dbUtility.NullToString(row("Title")),String)
+			Dim IsActive as Boolean = dbUtility.NullToBool(row("IsActive"))
+			Dim IsApproved as Boolean = dbUtility.NullToBool(row("IsApproved"))
+			Dim IsLocked as Boolean = dbUtility.NullToBool(row("IsLocked"))
+			Dim LastLoginDate as DateTime = dbUtility.NullToDate(row("LastLoginDate"))
+			Dim Name as String = dbUtility.NullToString(row("Name"))
+			Dim Notes as String = dbUtility.NullToString(row("Notes"))
+			Dim Number as String = dbUtility.NullToString(row("Number"))
+			Dim Password as String = dbUtility.NullToString(row("Password"))
+			Dim Phone as String = dbUtility.NullToString(row("Phone"))
+			Dim PictureURL as String = dbUtility.NullToString(row("PictureURL"))
+			Dim Question as String = dbUtility.NullToString(row("Question"))
+			Dim Title as String = dbUtility.NullToString(row("Title"))
 			Dim UserID2 as Integer = CType(dbUtility.NullToZero(row("UserID")),Integer)
 			objCol.Add(New Member(MemberID,AddressID,Answer,Biography,BirthDate,Comment,DateStamp,Email,Extension,IsActive,IsApproved,IsLocked,LastLoginDate,Name,Notes,Number,Password,Phone,PictureURL,Question,Title,UserID2))
 			i+=1
