@@ -150,8 +150,7 @@ Public Class AddressDAO
         SQL.Append(", ")
         SQL.Append("'" + biz.RegionID.ToString() + "'")
         SQL.Append(")")
-        Dim NewID As Integer = CInt(AccessDb.Insert(SQL.ToString(), True))
-        Return NewID
+        Return AccessDb.Insert(SQL.ToString(), True)
     End Function
 
     Public Sub Update(ByVal biz As Address)

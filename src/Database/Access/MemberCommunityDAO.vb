@@ -170,9 +170,7 @@ Public Class MemberCommunityDAO
         sql.Append("'" + biz.MemberID.ToString + "'")
         sql.Append(")")
 
-        Dim newID As Integer = AccessDb.Insert(sql.ToString(), True)
-
-        Return newID
+        Return AccessDb.Insert(sql.ToString(), True)
 
     End Function
 

@@ -286,9 +286,7 @@ Public Class MemberDAO
         sql.Append("'" + biz.UserID.ToString + "'")
         sql.Append(")")
 
-        Dim newID As Integer = AccessDb.Insert(sql.ToString(), True)
-
-        Return newID
+        Return AccessDb.Insert(sql.ToString(), True)
 
     End Function
 

@@ -137,9 +137,7 @@ Public Class RegionDAO
         sql.Append(ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote)
         sql.Append(")")
 
-        Dim result As Integer = CType(AccessDb.Insert(sql.ToString,true),Integer)
-
-        Return result
+        Return AccessDb.Insert(sql.ToString, True)
     End Function
 
     ' Update a Region object

@@ -155,9 +155,7 @@ Public Class RoleDAO
         sql.Append("'" & biz.StartDate.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
         sql.Append(")")
 
-        Dim result As Integer = CType(AccessDb.Insert(sql.ToString,true),Integer)
-
-        Return result
+        Return AccessDb.Insert(sql.ToString, True)
     End Function
 
     ' Update a Role object

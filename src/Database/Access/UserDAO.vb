@@ -131,9 +131,7 @@ Public Class UserDAO
         sql.Append(ControlChars.Quote & biz.Name.ToString.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote) & ControlChars.Quote)
         sql.Append(")")
 
-        Dim result As Integer = CType(AccessDb.Insert(sql.ToString,true),Integer)
-
-        Return result
+        Return AccessDb.Insert(sql.ToString, True)
     End Function
 
     ' Update a User object
