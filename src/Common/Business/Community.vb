@@ -261,11 +261,11 @@ Public Class Community
     ''' </summary>
     Public Property MemberCommunities As List(Of MemberCommunity)
         Get
-            Dim facem As New Database.MemberCommunityFacade
+            Dim facade As New Database.MemberCommunityFacade
             ' For CommunityID 42 the filter is "[CommunityID]=42".
             Dim query As String = "[CommunityID]=" & m_CommunityID.ToString()
             m_MemberCommunityProxy = New List(Of MemberCommunity)
-            m_MemberCommunityProxy.AddRange(facem.GetMemberCommunityArrayWhere(query))
+            m_MemberCommunityProxy.AddRange(facade.GetMemberCommunityArrayWhere(query))
             Return m_MemberCommunityProxy
         End Get
         Set(ByVal Value As List(Of MemberCommunity))
@@ -278,10 +278,10 @@ Public Class Community
     ''' </summary>
     Public Property Roles As List(Of Role)
         Get
-            Dim facem As New Database.RoleFacade
+            Dim facade As New Database.RoleFacade
             Dim query As String = "[CommunityID]=" & m_CommunityID.ToString()
             m_RoleProxy = New List(Of Role)
-            m_RoleProxy.AddRange(facem.GetRoleArrayWhere(query))
+            m_RoleProxy.AddRange(facade.GetRoleArrayWhere(query))
             Return m_RoleProxy
         End Get
         Set(ByVal Value As List(Of Role))
@@ -329,39 +329,39 @@ Public Class Community
     ''' sender is not used.
     ''' </summary>
     Public Sub CreateMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.InsertMemberCommunity(e.MemberCommunity)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.InsertMemberCommunity(e.MemberCommunity)
     End Sub
 
     ''' <summary>
     ''' Only the MemberCommunityID of the argument reaches the facade; other fields are ignored.
     ''' </summary>
     Public Sub RemoveMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.DeleteMemberCommunity(e.MemberCommunity.MemberCommunityID)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.DeleteMemberCommunity(e.MemberCommunity.MemberCommunityID)
     End Sub
 
     Public Sub UpdateMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.UpdateMemberCommunity(e.MemberCommunity)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.UpdateMemberCommunity(e.MemberCommunity)
     End Sub
 
     ''' <summary>
     ''' Role counterparts of the handlers above; RemoveRole likewise passes only RoleID.
     ''' </summary>
     Public Sub CreateRole(ByVal sender As Object, ByVal e As RoleEventArgs)
-        Dim facem As New Database.RoleFacade
-        facem.InsertRole(e.Role)
+        Dim facade As New Database.RoleFacade
+        facade.InsertRole(e.Role)
     End Sub
 
     Public Sub RemoveRole(ByVal sender As Object, ByVal e As RoleEventArgs)
-        Dim facem As New Database.RoleFacade
-        facem.DeleteRole(e.Role.RoleID)
+        Dim facade As New Database.RoleFacade
+        facade.DeleteRole(e.Role.RoleID)
     End Sub
 
     Public Sub UpdateRole(ByVal sender As Object, ByVal e As RoleEventArgs)
-        Dim facem As New Database.RoleFacade
-        facem.UpdateRole(e.Role)
+        Dim facade As New Database.RoleFacade
+        facade.UpdateRole(e.Role)
     End Sub
 
 #End Region
@@ -375,11 +375,11 @@ Public Class Community
         If m_AddressID <= 0 Then
             Exit Sub
         End If
-        Dim facem As New Database.AddressFacade
+        Dim facade As New Database.AddressFacade
         Dim query As String = "[AddressID]=" & m_AddressID.ToString()
         ' Only the first match is kept, and any later matches are ignored. With none, Address
         ' stays Nothing.
-        Dim found() As Address = facem.GetAddressArrayWhere(query)
+        Dim found() As Address = facade.GetAddressArrayWhere(query)
         If found.Length > 0 Then m_Address = found(0)
     End Sub
 

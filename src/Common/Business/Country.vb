@@ -98,10 +98,10 @@ Public Class Country
     ''' </summary>
     Public Property Regions As List(Of Region)
         Get
-            Dim facem As New Database.RegionFacade
+            Dim facade As New Database.RegionFacade
             Dim query As String = "[CountryID]=" & m_CountryID.ToString()
             m_RegionProxy = New List(Of Region)
-            m_RegionProxy.AddRange(facem.GetRegionArrayWhere(query))
+            m_RegionProxy.AddRange(facade.GetRegionArrayWhere(query))
             Return m_RegionProxy
         End Get
         Set(ByVal Value As List(Of Region))
@@ -145,21 +145,21 @@ Public Class Country
     End Sub
 
     Public Sub CreateRegion(ByVal sender As Object, ByVal e As RegionEventArgs)
-        Dim facem As New Database.RegionFacade
-        facem.InsertRegion(e.Region)
+        Dim facade As New Database.RegionFacade
+        facade.InsertRegion(e.Region)
     End Sub
 
     ''' <summary>
     ''' Passes only RegionID to the facade; other fields of the region are ignored.
     ''' </summary>
     Public Sub RemoveRegion(ByVal sender As Object, ByVal e As RegionEventArgs)
-        Dim facem As New Database.RegionFacade
-        facem.DeleteRegion(e.Region.RegionID)
+        Dim facade As New Database.RegionFacade
+        facade.DeleteRegion(e.Region.RegionID)
     End Sub
 
     Public Sub UpdateRegion(ByVal sender As Object, ByVal e As RegionEventArgs)
-        Dim facem As New Database.RegionFacade
-        facem.UpdateRegion(e.Region)
+        Dim facade As New Database.RegionFacade
+        facade.UpdateRegion(e.Region)
     End Sub
 
 #End Region

@@ -303,10 +303,10 @@ Public Class Member
     ''' </summary>
     Public Property MemberCommunities As List(Of MemberCommunity)
         Get
-            Dim facem As New Database.MemberCommunityFacade
+            Dim facade As New Database.MemberCommunityFacade
             Dim query As String = "[MemberID]=" & m_MemberID.ToString()
             m_MemberCommunityProxy = New List(Of MemberCommunity)
-            m_MemberCommunityProxy.AddRange(facem.GetMemberCommunityArrayWhere(query))
+            m_MemberCommunityProxy.AddRange(facade.GetMemberCommunityArrayWhere(query))
             Return m_MemberCommunityProxy
         End Get
         Set(ByVal Value As List(Of MemberCommunity))
@@ -354,21 +354,21 @@ Public Class Member
     ''' sender is not used.
     ''' </summary>
     Public Sub CreateMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.InsertMemberCommunity(e.MemberCommunity)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.InsertMemberCommunity(e.MemberCommunity)
     End Sub
 
     ''' <summary>
     ''' Only MemberCommunityID reaches the facade; other fields are ignored.
     ''' </summary>
     Public Sub RemoveMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.DeleteMemberCommunity(e.MemberCommunity.MemberCommunityID)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.DeleteMemberCommunity(e.MemberCommunity.MemberCommunityID)
     End Sub
 
     Public Sub UpdateMemberCommunity(ByVal sender As Object, ByVal e As MemberCommunityEventArgs)
-        Dim facem As New Database.MemberCommunityFacade
-        facem.UpdateMemberCommunity(e.MemberCommunity)
+        Dim facade As New Database.MemberCommunityFacade
+        facade.UpdateMemberCommunity(e.MemberCommunity)
     End Sub
 
 #End Region
@@ -385,10 +385,10 @@ Public Class Member
         If m_AddressID <= 0 Then
             Exit Sub
         End If
-        Dim facem As New Database.AddressFacade
+        Dim facade As New Database.AddressFacade
         Dim query As String = "[AddressID]=" & m_AddressID.ToString()
         ' Only the first match is kept. With none, Address stays Nothing.
-        Dim found() As Address = facem.GetAddressArrayWhere(query)
+        Dim found() As Address = facade.GetAddressArrayWhere(query)
         If found.Length > 0 Then m_Address = found(0)
     End Sub
 
@@ -400,10 +400,10 @@ Public Class Member
         If m_UserID <= 0 Then
             Exit Sub
         End If
-        Dim facem As New Database.UserFacade
+        Dim facade As New Database.UserFacade
         Dim query As String = "[UserID]=" & m_UserID.ToString()
         ' Only the first match is kept. With none, User stays Nothing.
-        Dim found() As User = facem.GetUserArrayWhere(query)
+        Dim found() As User = facade.GetUserArrayWhere(query)
         If found.Length > 0 Then m_User = found(0)
     End Sub
 
