@@ -169,9 +169,9 @@ Namespace Common.Business
                 Dim facade As Database.CommunityFacade = New Database.CommunityFacade()
                 ' For m_CommunityID = 42 this gives "[CommunityID]=42".
                 Dim whereClause As String = "[CommunityID]=" + m_CommunityID.ToString()
-                Dim tmp() As Community = facade.GetCommunityArrayWhere(whereClause)
+                Dim found() As Community = facade.GetCommunityArrayWhere(whereClause)
                 ' Only the first match is kept. With an empty result array Community stays Nothing.
-                If tmp.Length > 0 Then m_Community = tmp(0)
+                If found.Length > 0 Then m_Community = found(0)
 
             End If
         End Sub
@@ -185,8 +185,8 @@ Namespace Common.Business
                 Dim facade As Database.MemberFacade = New Database.MemberFacade()
                 ' For m_MemberID = 7 this gives "[MemberID]=7".
                 Dim whereClause As String = "[MemberID]=" + m_MemberID.ToString()
-                Dim tmp() As Member = facade.GetMemberArrayWhere(whereClause)
-                If tmp.Length > 0 Then m_Member = tmp(0)
+                Dim found() As Member = facade.GetMemberArrayWhere(whereClause)
+                If found.Length > 0 Then m_Member = found(0)
 
             End If
         End Sub

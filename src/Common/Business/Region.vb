@@ -203,9 +203,9 @@ Namespace Common.Business
                 ' Extended property
                 Dim facade As Database.CountryFacade = New Database.CountryFacade()
                 Dim whereClause As String = "[CountryID]=" + m_CountryID.ToString()
-                Dim tmp() As Country = facade.GetCountryArrayWhere(whereClause)
+                Dim found() As Country = facade.GetCountryArrayWhere(whereClause)
                 ' Only the first match is kept. With an empty result array Country stays Nothing.
-                If tmp.Length > 0 Then m_Country = tmp(0)
+                If found.Length > 0 Then m_Country = found(0)
 
             End If
         End Sub

@@ -255,9 +255,9 @@ Namespace Common.Business
                 Dim facade As Database.CommunityFacade = New Database.CommunityFacade()
                 ' For m_CommunityID = 42 this gives "[CommunityID]=42".
                 Dim whereClause As String = "[CommunityID]=" + m_CommunityID.ToString()
-                Dim tmp() As Community = facade.GetCommunityArrayWhere(whereClause)
+                Dim found() As Community = facade.GetCommunityArrayWhere(whereClause)
                 ' Only the first match is kept. With an empty result array Community stays Nothing.
-                If tmp.Length > 0 Then m_Community = tmp(0)
+                If found.Length > 0 Then m_Community = found(0)
 
             End If
         End Sub

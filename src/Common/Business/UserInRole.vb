@@ -152,9 +152,9 @@ Namespace Common.Business
                 Dim facade As Database.RoleFacade = New Database.RoleFacade()
                 ' For m_RoleID = 3 this gives "[RoleID]=3".
                 Dim whereClause As String = "[RoleID]=" + m_RoleID.ToString()
-                Dim tmp() As Role = facade.GetRoleArrayWhere(whereClause)
+                Dim found() As Role = facade.GetRoleArrayWhere(whereClause)
                 ' Only the first match is kept. With an empty result array Role stays Nothing.
-                If tmp.Length > 0 Then m_Role = tmp(0)
+                If found.Length > 0 Then m_Role = found(0)
 
             End If
         End Sub
@@ -167,9 +167,9 @@ Namespace Common.Business
                 ' Extended property
                 Dim facade As Database.UserFacade = New Database.UserFacade()
                 Dim whereClause As String = "[UserID]=" + m_UserID.ToString()
-                Dim tmp() As User = facade.GetUserArrayWhere(whereClause)
+                Dim found() As User = facade.GetUserArrayWhere(whereClause)
                 ' Only the first match is kept. With an empty result array User stays Nothing.
-                If tmp.Length > 0 Then m_User = tmp(0)
+                If found.Length > 0 Then m_User = found(0)
 
             End If
         End Sub
