@@ -1,7 +1,7 @@
 Imports LorreRen.Database.Access
 
 ''' <summary>
-''' Job 13: SQL run directly through AccessDb and the factory.
+''' SQL run directly through AccessDb and the factory.
 ''' </summary>
 Public Class AccessDbTests
 

@@ -2,7 +2,7 @@ Imports LorreRen.Common.Business
 Imports LorreRen.Database
 
 ''' <summary>
-''' Job 15: Columns names criteria text (the ...Column form) and DataRow fields (the bare form).
+''' Columns names criteria text (the ...Column form) and DataRow fields (the bare form).
 ''' </summary>
 Public Class ColumnsTests
 

@@ -3,7 +3,7 @@ Imports LorreRen.Database
 Imports LorreRen.Database.Access
 
 ''' <summary>
-''' Job 17: DAO-level calls.
+''' DAO-level calls.
 ''' </summary>
 Public Class DaoTests
 

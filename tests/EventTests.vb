@@ -2,7 +2,7 @@ Imports LorreRen.Common.Business
 Imports LorreRen.Database
 
 ''' <summary>
-''' Job 12: a child saved, updated and deleted through its events, with a parent's handlers
+''' A child saved, updated and deleted through its events, with a parent's handlers
 ''' attached.
 ''' </summary>
 Public Class EventTests

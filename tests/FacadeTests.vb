@@ -2,7 +2,7 @@ Imports LorreRen.Common.Business
 Imports LorreRen.Database
 
 ''' <summary>
-''' Jobs 1-10: each table kept through its facade. Records are compared by ToString, which lists
+''' Each table kept through its facade. Records are compared by ToString, which lists
 ''' every field.
 ''' </summary>
 Public Class FacadeTests

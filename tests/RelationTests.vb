@@ -2,7 +2,7 @@ Imports LorreRen.Common.Business
 Imports LorreRen.Database
 
 ''' <summary>
-''' Job 11: lazy parents and child lists of the business objects.
+''' Lazy parents and child lists of the business objects.
 ''' </summary>
 Public Class RelationTests
 

@@ -2,7 +2,7 @@ Imports LorreRen.Common.Business
 Imports LorreRen.Database
 
 ''' <summary>
-''' Job 16: a record's ToString text.
+''' A record's ToString text.
 ''' </summary>
 Public Class ToStringTests
 
